@@ -182,7 +182,7 @@ L0:
                 If hProc <> 0 Then
                     Result = EnumProcessModules(hProc, arrModules(1), 1, cbNeeded)
                     If Result Then
-                        mName = Space(MAX_PATH)
+                        mName = Space(500)
                         Size = 500
                         Result = GetModuleFileNameEx(hProc, arrModules(1), mName, Size)
                         ' The result is the number of characters copied, so Left cuts off the
@@ -215,6 +215,7 @@ L0:
             ' The key is opened read-only, and GetValue returns Difolt when the value name is
             ' missing.
             strClassId = CStr(regkeyClassId.GetValue(Key, Difolt))
+            regkeyClassId.Close()
             txtReturn.Text = strClassId
         Else
             txtReturn.Text = Difolt
@@ -266,6 +267,7 @@ L0:
                     If Trim(DLL5) <> "" And InStr(strName, LCase(DLL5)) <> 0 Then ProcesKoristiDLL = True
                 Next mo
             End If
+            p(i).Dispose()
         Next i
 
     End Function

@@ -79,6 +79,24 @@ Public Class FormTests
             Assert.Equal(Process.GetCurrentProcess().MainModule.FileName, Ask(form, "exefromhwnd", CStr(form.Handle.ToInt32())))
             Assert.Equal("", Ask(form, "exefromhwnd", "1"))
             Assert.Equal("", Ask(form, "exefromhwnd", "window"))
+            ' A program whose path is longer than MAX_PATH (260) characters.
+            Dim top = IO.Path.Combine(IO.Path.GetTempPath(), New String("d"c, 150))
+            Dim program = IO.Path.Combine(top, New String("d"c, 150), "xmessage")
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(program))
+            IO.File.Copy("/usr/bin/xmessage", program, True)
+            Using viewer = Process.Start(program, "-title HydraMouseLongPath hello")
+                Dim info As String = ""
+                Dim deadline = Date.Now.AddSeconds(10)
+                While Not info.Contains("Window id: ") AndAlso Date.Now < deadline
+                    Using xwininfo = Process.Start(New ProcessStartInfo("xwininfo", "-name HydraMouseLongPath") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                        info = xwininfo.StandardOutput.ReadToEnd()
+                    End Using
+                End While
+                Dim answer = Ask(form, "exefromhwnd", CStr(Convert.ToInt32(info.Split(" "c)(3), 16)))
+                viewer.Kill()
+                Assert.Equal(program, answer)
+            End Using
+            IO.Directory.Delete(top, True)
         End Using
     End Sub
 
