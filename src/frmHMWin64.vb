@@ -157,20 +157,16 @@ L0:
     End Function
 
     Private Function ExePathProzora(ByVal hProzor As Integer) As String
-        Dim PutanjaApp As String
-        PutanjaApp = getMyExeName(hProzor)
-        ExePathProzora = PutanjaApp
+        ExePathProzora = getMyExeName(hProzor)
     End Function
     Private Function getMyExeName(ByVal hWnd As Integer) As String
 
         Dim arrModules(1) As Integer, cbNeeded As Integer, Result As Integer
-        Dim hProcess As Integer, hProc As Integer, strATemp As String, CloseX As Integer
+        Dim hProc As Integer
         Dim Size As Integer, mName As String, ProcessID As Integer
         Select Case hWnd
             Case 0 : Exit Function
             Case Else
-
-                strATemp = New String(Chr(0), 256)
 
                 Result = GetWindowThreadProcessId(hWnd, ProcessID)
 
@@ -191,7 +187,7 @@ L0:
                     End If
                 End If
 
-                CloseX = CloseHandle(hProc)
+                CloseHandle(hProc)
         End Select
 
     End Function
@@ -241,7 +237,6 @@ L0:
     End Function
     Private Function ProcesKoristiDLL(ByVal ProcesID As Long, ByVal DLL1 As String, ByVal DLL2 As String, ByVal DLL3 As String, ByVal DLL4 As String, ByVal DLL5 As String) As String
         Dim strName As String
-        Dim proclist As New Generic.List(Of String)
 
         Dim p As Process() = Process.GetProcesses()
 
