@@ -222,14 +222,14 @@ L0:
         Dim strPath As String
         ' The buffer is filled with nulls so the path can be cut at the first null.
         strPath = New String(Chr(0), MAX_PATH)
-        lngR = modMain.SHGetFolderPath(0, lngCSIDL, 0, 0, strPath)
+        lngR = modMain.SHGetFolderPath(0, lngCSIDL, 0, SHGFP_TYPE_CURRENT, strPath)
         Select Case lngR
-            ' Only 0 is treated as success. Every other result returns "".
-            Case 0
+            ' Only S_OK is treated as success. Every other result returns "".
+            Case S_OK
                 SpecialFolderPath = VB.Left(strPath, InStr(1, strPath, vbNullChar) - 1)
-            Case 1
+            Case S_FALSE
                 SpecialFolderPath = ""
-            Case -2147024809
+            Case E_INVALIDARG
                 SpecialFolderPath = "" ' Win98
             Case Else
                 SpecialFolderPath = ""
