@@ -193,26 +193,26 @@ L0:
     End Function
     Private Sub RegistryGetValue(ByVal ClassKey As String, ByVal Section As String, ByVal Key As String, ByVal Difolt As String)
         On Error Resume Next
-        Dim regkeyClassId As Microsoft.Win32.RegistryKey
+        Dim regKey As Microsoft.Win32.RegistryKey
         Select Case ClassKey
             Case HKEY_CLASSES_ROOT
-                regkeyClassId = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(Section, False)
+                regKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(Section, False)
             Case HKEY_LOCAL_MACHINE
-                regkeyClassId = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Section, False)
+                regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(Section, False)
             Case HKEY_CURRENT_USER
-                regkeyClassId = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Section, False)
+                regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Section, False)
             Case HKEY_USERS
-                regkeyClassId = Microsoft.Win32.Registry.Users.OpenSubKey(Section, False)
+                regKey = Microsoft.Win32.Registry.Users.OpenSubKey(Section, False)
         End Select
         ' An unknown hive or a missing section leaves the key Nothing, and the default is
         ' returned.
-        If Not regkeyClassId Is Nothing Then
-            Dim strClassId As String
+        If Not regKey Is Nothing Then
+            Dim strValue As String
             ' The key is opened read-only, and GetValue returns Difolt when the value name is
             ' missing.
-            strClassId = CStr(regkeyClassId.GetValue(Key, Difolt))
-            regkeyClassId.Close()
-            txtReturn.Text = strClassId
+            strValue = CStr(regKey.GetValue(Key, Difolt))
+            regKey.Close()
+            txtReturn.Text = strValue
         Else
             txtReturn.Text = Difolt
         End If
